@@ -1285,6 +1285,10 @@ Public Class Form1
             EnsoText = Replace(EnsoText, ".,", "." & ChrW(&H25CB) & ",")
             EnsoText = Replace(EnsoText, ".:", "." & ChrW(&H25CB) & ":")
             EnsoText = Replace(EnsoText, "..", "." & ChrW(&H25CB) & ".")
+            ' One pass leaves every second slot of a longer run of empty slots, such as ",,,".
+            EnsoText = Replace(EnsoText, ",,", "," & ChrW(&H25CB) & ",")
+            EnsoText = Replace(EnsoText, "::", ":" & ChrW(&H25CB) & ":")
+            EnsoText = Replace(EnsoText, "..", "." & ChrW(&H25CB) & ".")
 
             ' A leading separator gets a rest in front for the same reason.
             If Mid(EnsoText, 1, 1) = "," Or Mid(EnsoText, 1, 1) = ":" Or Mid(EnsoText, 1, 1) = "." Then
