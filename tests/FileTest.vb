@@ -92,6 +92,14 @@ Public Class FileTest
                 28, &H90, 0, 0, 32, &H80, 0, 0,
                 0, &HFF, &H2F, 0}
             Assert.Equal(expected, File.ReadAllBytes(p))
+            ' Piano keeps each note on for its whole step.
+            Ctl(Of RadioButton)(f, "rdoPiano").Checked = True
+            Score(f).Text = "合:"
+            p = Path.Combine(Folder, "piano.mid")
+            Kotae(f, Sub() Click(f, "btnMdGen"), p)
+            Assert.Equal(New Byte() {0, 0, 0, 30, 0, &HFF, &H51, 3, &HE, &H9, &HC0, 0, &HC0, 0,
+                                     0, &H90, &H3C, &H64, 16, &H80, &H3C, &H64, 0, &H90, 0, 0, 16, &H80, 0, 0,
+                                     0, &HFF, &H2F, 0}, File.ReadAllBytes(p).Skip(18))
         Finally
             f.Dispose()
         End Try

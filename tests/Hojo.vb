@@ -19,7 +19,7 @@ Module Hojo
         Environment.SetEnvironmentVariable("MIDI_OUT_LOG", MidiLogFile)
         ' A new process starts with these values; the tests share one process.
         Init_Flg = 0 : cyosi = 0 : base_key = 0 : KyoJyak = 0 : T_Intv = 600 : neiro = &H6A
-        OtoKesi_Nasi = 0 : Cyudan_Flg = 0 : Krkes_Flg = 0 : DNote_Idx = 0 : BNote_Idx = 0
+        OtoKesi_Nasi = 0 : Cyudan_Flg = 0 : Krkes_Flg = 0 : DNote_Idx = 0 : BNote_Idx = 0 : onkai = 0
         Dim f As New Form1
         f.Show()
         Application.DoEvents()
