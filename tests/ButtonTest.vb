@@ -17,6 +17,8 @@ Public Class ButtonTest
             Assert.Equal("乙,合,四,工,○,", Score(f).Text)
             Assert.Equal(1, Score(f).SelectionStart)
             Assert.Equal(1, Score(f).SelectionLength)
+            Click(f, "btnNasi")
+            Assert.Equal("乙,○,合,四,工,○,", Score(f).Text)
         Finally
             f.Dispose()
         End Try
