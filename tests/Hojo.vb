@@ -112,12 +112,12 @@ Module Hojo
         Return msgs
     End Function
 
-    ''' <summary>Lets the form's timer run until the log shows the text, or the time is up.</summary>
-    Public Function Matsu(ByVal f As Form, ByVal mieru As String, ByVal ms As Integer) As Boolean
+    ''' <summary>Lets the form's timer run until the condition holds, or the time is up.</summary>
+    Public Function Matsu(ByVal kekka As Func(Of Boolean), ByVal ms As Integer) As Boolean
         Dim owari As DateTime = DateTime.Now.AddMilliseconds(ms)
         Do While DateTime.Now < owari
             Application.DoEvents()
-            If mieru IsNot Nothing AndAlso LogText(f).Contains(mieru) Then Return True
+            If kekka() Then Return True
             Threading.Thread.Sleep(5)
         Loop
         Return False

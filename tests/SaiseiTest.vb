@@ -12,7 +12,7 @@ Public Class SaiseiTest
             Assert.Empty(Kotae(f, Sub() Click(f, "btnPlay")))
             Assert.Equal("乙♭,○:中♭.○,○,○,尺", Score(f).Text)
             Assert.Contains("工工四を正規表現に置き換えました。", LogText(f))
-            Assert.True(Matsu(f, "演奏を終了しました。", 5000))
+            Assert.True(Matsu(Function() LogText(f).Contains("演奏を終了しました。"), 5000))
             Assert.Equal({"midiOutShortMsg 643D90", "midiOutShortMsg 644490", "midiOutShortMsg 644790"}, NoteOn())
             Assert.True(Ctl(Of Button)(f, "btnPlay").Enabled)
         Finally
@@ -28,29 +28,23 @@ Public Class SaiseiTest
             Score(f).Text = "合,四,工,"
             MidiLogClear()
             Kii(f, Keys.F1)
-            Dim owari As DateTime = DateTime.Now.AddSeconds(5)
-            Do While NoteOn().Length = 0 AndAlso DateTime.Now < owari
-                Application.DoEvents()
-            Loop
+            Assert.True(Matsu(Function() NoteOn().Length > 0, 5000))
             Kii(f, Keys.F2)
             Assert.Contains("演奏を一時停止しました。", LogText(f))
-            Matsu(f, Nothing, 700)
+            Matsu(Function() False, 700)
             Assert.Equal({"midiOutShortMsg 643C90"}, NoteOn())
             Kii(f, Keys.F1)
-            Assert.True(Matsu(f, "演奏を終了しました。", 5000))
+            Assert.True(Matsu(Function() LogText(f).Contains("演奏を終了しました。"), 5000))
             Assert.Equal({"midiOutShortMsg 643C90", "midiOutShortMsg 644190", "midiOutShortMsg 644890"}, NoteOn())
             ' Repeat starts over after the end, until F3 stops it.
             Ctl(Of CheckBox)(f, "cbxRenzoku").Checked = True
             MidiLogClear()
             Kii(f, Keys.F1)
-            owari = DateTime.Now.AddSeconds(8)
-            Do While NoteOn().Length < 4 AndAlso DateTime.Now < owari
-                Application.DoEvents()
-            Loop
+            Assert.True(Matsu(Function() NoteOn().Length >= 4, 8000))
             Kii(f, Keys.F3)
             Assert.Contains("演奏を停止しました。", LogText(f))
             Dim played As Integer = NoteOn().Length
-            Matsu(f, Nothing, 700)
+            Matsu(Function() False, 700)
             Assert.Equal(played, NoteOn().Length)
             Assert.Equal({"midiOutShortMsg 643C90", "midiOutShortMsg 644190", "midiOutShortMsg 644890", "midiOutShortMsg 643C90"}, NoteOn().Take(4))
         Finally
@@ -67,7 +61,7 @@ Public Class SaiseiTest
             Assert.Equal({"識別できない工工四の文字が存在します。"}, Kotae(f, Sub() Click(f, "btnPlay")))
             Assert.Equal(4, Score(f).SelectionStart)
             Assert.Contains("3個目の「X」は識別できない工工四の文字です。", LogText(f))
-            Matsu(f, Nothing, 300)
+            Matsu(Function() False, 300)
             Assert.Empty(NoteOn())
         Finally
             f.Dispose()
