@@ -862,7 +862,8 @@ Public Class Form1
                 End If
                 PrintLine(3, txholder)
 
-                txholder = rtxtKnkns.Text
+                ' A line break in the score is a full-beat separator, so it is written as ",".
+                txholder = Replace(rtxtKnkns.Text, ChrW(&HA), ",")
                 PrintLine(3, txholder)
 
                 FNMLen = Len(Slsh_FNM)

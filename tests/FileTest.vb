@@ -52,7 +52,8 @@ Public Class FileTest
             Assert.False(File.Exists(Path.Combine(Folder, "none.txt")))
             Ctl(Of RadioButton)(f, "rdoSan").Checked = True
             Idou(f, "trcbKey", 2)
-            Score(f).Text = "合,乙:"
+            ' A line break in the score is a beat, so it is saved as ",".
+            Score(f).Text = "合" & vbLf & "乙:"
             Dim p As String = Path.Combine(Folder, "c.txt")
             Kotae(f, Sub() Click(f, "btnSave"), p)
             Assert.Equal({"調子=三下げ", "キー=-0.5", "合,乙:"}, File.ReadAllLines(p))
