@@ -7,7 +7,7 @@ Public Class SaiseiTest
         Dim f As Form1 = Kidou()
         Try
             Idou(f, "trcbTemp", 9)
-            Score(f).Text = "合＃，　：中ｂ．,,,尺"
+            Score(f).Text = "合＃，　：中ｂ．," & vbLf & vbLf & "尺"
             MidiLogClear()
             Assert.Empty(Kotae(f, Sub() Click(f, "btnPlay")))
             Assert.Equal("乙♭,○:中♭.○,○,○,尺", Score(f).Text)
