@@ -907,6 +907,7 @@ Public Class Form1
         Dim Tmp_Name As String
         Dim MidiSze, Tmp_Neiro, Tmp_Key, Tmp_Choshi, Tmp_KyoJyak, Tmp_OtoKesi, Tmp_Itvl As Integer
         Dim TblRetCd As Integer
+        Dim MidiFile As FileStream = Nothing
 
         Tmp_Neiro = 0
         Tmp_Key = 0
@@ -970,7 +971,7 @@ Public Class Form1
 
             LogEdit("Ｍｉｄｉファイルに変換中・・・")
 
-            Dim MidiFile As New FileStream(mid_FNM, FileMode.Create, FileAccess.Write)
+            MidiFile = New FileStream(mid_FNM, FileMode.Create, FileAccess.Write)
             '共通ヘッダ分割数置き換え
             MIDI_Hed(13) = MIDI_BUNKAINO
             ' Byte 13 is the low byte of the division field in the standard MIDI header, so
@@ -1102,6 +1103,9 @@ Public Class Form1
         Catch ex As System.Exception
             LogEdit("アプリケーションエラー:btnMdGen_Click " & ex.Message & "," & ex.Source)
         Finally
+            If MidiFile IsNot Nothing Then
+                MidiFile.Close()
+            End If
         End Try
     End Sub
 
