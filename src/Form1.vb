@@ -1161,7 +1161,7 @@ Public Class Form1
         ' 撥音ラベル非表示
         DNote_Idx = 0
         For kk = 0 To lblNoteMax - 1
-            lblNoteTbl(DNote_Idx).Location = New Point(lblNoteTbl(DNote_Idx).Location.X, DNote_Base)
+            lblNoteTbl(kk).Location = New Point(lblNoteTbl(kk).Location.X, DNote_Base)
             lblNoteTbl(kk).Visible = False
         Next
 
