@@ -88,7 +88,7 @@ Public Class Form1
             ' restore.
             BNote_Color_Base = btnAi.BackColor
 
-            btnItvChng.Text = "半拍(&A)"
+            btnItvChng.Text = ICNG_HAN
             btnItvChng.Enabled = False
 
             rtxtKnkns.Focus()
@@ -566,7 +566,7 @@ Public Class Form1
         rtxtKnkns.Focus()
 
         btnItvChng.Enabled = True
-        btnItvChng.Text = "半拍(&A)"
+        btnItvChng.Text = ICNG_HAN
     End Sub
 
     ''' <summary>
@@ -587,7 +587,7 @@ Public Class Form1
 
         '半拍一拍ボタン制御
         btnItvChng.Enabled = False
-        btnItvChng.Text = "半拍(&A)"
+        btnItvChng.Text = ICNG_HAN
 
     End Sub
 
@@ -610,10 +610,10 @@ Public Class Form1
             ' The Mid statement replaces the character in place, so the length of the text and the
             ' selection stay valid.
             Mid(rtxtKnkns.Text, SelectionStart + 1, SelectionLength) = ":"
-            btnItvChng.Text = "一拍(&A)"
+            btnItvChng.Text = ICNG_ICH
         ElseIf Mid(rtxtKnkns.Text, SelectionStart + 1, SelectionLength) = ":" Then
             Mid(rtxtKnkns.Text, SelectionStart + 1, SelectionLength) = ","
-            btnItvChng.Text = "半拍(&A)"
+            btnItvChng.Text = ICNG_HAN
         Else
             btnItvChng.Enabled = False
         End If
@@ -770,7 +770,7 @@ Public Class Form1
         Finally
             '半拍一拍ボタン制御
             btnItvChng.Enabled = False
-            btnItvChng.Text = "半拍(&A)"
+            btnItvChng.Text = ICNG_HAN
             If FileOpen_Flg = 1 Then
                 FileClose(2)
             End If
@@ -887,7 +887,7 @@ Public Class Form1
         Finally
             '半拍一拍ボタン制御
             btnItvChng.Enabled = False
-            btnItvChng.Text = "半拍(&A)"
+            btnItvChng.Text = ICNG_HAN
             If FileOpen_Flg = 1 Then
                 FileClose(3)
             End If
@@ -1167,7 +1167,7 @@ Public Class Form1
 
         '半拍一拍ボタン制御
         btnItvChng.Enabled = False
-        btnItvChng.Text = "半拍(&A)"
+        btnItvChng.Text = ICNG_HAN
     End Sub
 
     Private Sub btnUndo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUndo.Click
@@ -1178,7 +1178,7 @@ Public Class Form1
 
         '半拍一拍ボタン制御
         btnItvChng.Enabled = False
-        btnItvChng.Text = "半拍(&A)"
+        btnItvChng.Text = ICNG_HAN
     End Sub
 
     Private Sub btnPlay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPlay.Click
@@ -1363,7 +1363,7 @@ Public Class Form1
                     rtxtKnkns.ScrollToCaret()
                     rtxtKnkns.Focus()
                     btnItvChng.Enabled = False
-                    btnItvChng.Text = "半拍(&A)"
+                    btnItvChng.Text = ICNG_HAN
                     KnknsRetCd = 1
                     ' Return codes are 0 when the table was built, 1 for an unknown token (with
                     ' the table left partly filled) and 99 for an exception. Callers play or
@@ -1415,7 +1415,7 @@ Public Class Form1
 
         '半拍一拍ボタン制御
         btnItvChng.Enabled = False
-        btnItvChng.Text = "半拍(&A)"
+        btnItvChng.Text = ICNG_HAN
 
         ' The first note waits one full T_Intv, whatever separator it has.
         Timer_Cancel = False
@@ -1488,7 +1488,7 @@ Public Class Form1
 
         '半拍一拍ボタン制御
         btnItvChng.Enabled = False
-        btnItvChng.Text = "半拍(&A)"
+        btnItvChng.Text = ICNG_HAN
 
         ' 撥音ラベル表現
         btnNoteTbl(BNote_Idx).BackColor = BNote_Color_Base
@@ -1653,69 +1653,69 @@ Public Class Form1
                 u_jiru = 0
                 n_jiru = 0
                 m_jiru = 0
-                btnOtu.Text = "乙(&B)"
-                btnRou.Text = "老(&M)"
-                btnGerou.Text = "下老(&,)"
-                btnGerouS.Text = ChrW(&H3000) & ChrW(&H3000) & "(&.)"
-                btnChuuF.Text = ChrW(&H3000) & ChrW(&H3000) & "(&J)"
-                btnChuu.Text = "中(&K)"
-                btnSyaku.Text = "尺(&L)"
-                btnSyakuS.Text = "尺(&;)"
-                btnRokuF.Text = ChrW(&H3000) & ChrW(&H3000) & "(&U)"
-                btnRoku.Text = "六(&I)"
-                btnSiti.Text = "七(&O)"
-                btnSitiS.Text = ChrW(&H3000) & ChrW(&H3000) & "(&P)"
+                btnOtu.Text = OTU_1
+                btnRou.Text = ROU_1
+                btnGerou.Text = GEROU_1
+                btnGerouS.Text = GEROUS_2
+                btnChuuF.Text = CYUUF_2
+                btnChuu.Text = CYUU_1
+                btnSyaku.Text = SYAKU_1
+                btnSyakuS.Text = SYAKUS_1
+                btnRokuF.Text = ROKUF_2
+                btnRoku.Text = ROKU_1
+                btnSiti.Text = SITI_1
+                btnSitiS.Text = SITIS_2
             ' 二揚 raises the middle string 2 semitones.
             Case Is = 1
                 u_jiru = 0
                 n_jiru = 2
                 m_jiru = 0
-                btnOtu.Text = "乙(&B)"
-                btnRou.Text = "老(&M)"
-                btnGerou.Text = "下老(&,)"
-                btnGerouS.Text = "下老(&.)"
-                btnChuuF.Text = ChrW(&H3000) & ChrW(&H3000) & "(&J)"
-                btnChuu.Text = "中(&K)"
-                btnSyaku.Text = ChrW(&H3000) & ChrW(&H3000) & "(&L)"
-                btnSyakuS.Text = ChrW(&H3000) & ChrW(&H3000) & "(&;)"
-                btnRokuF.Text = ChrW(&H3000) & ChrW(&H3000) & "(&U)"
-                btnRoku.Text = "六(&I)"
-                btnSiti.Text = "七(&O)"
-                btnSitiS.Text = "七(&P)"
+                btnOtu.Text = OTU_1
+                btnRou.Text = ROU_1
+                btnGerou.Text = GEROU_1
+                btnGerouS.Text = GEROUS_1
+                btnChuuF.Text = CYUUF_2
+                btnChuu.Text = CYUU_1
+                btnSyaku.Text = SYAKU_2
+                btnSyakuS.Text = SYAKUS_2
+                btnRokuF.Text = ROKUF_2
+                btnRoku.Text = ROKU_1
+                btnSiti.Text = SITI_1
+                btnSitiS.Text = SITIS_1
             ' 三下げ lowers the string for lblMjiru by 2 semitones.
             Case Is = 2
                 u_jiru = 0
                 n_jiru = 0
                 m_jiru = -2
-                btnOtu.Text = "乙(&B)"
-                btnRou.Text = "老(&M)"
-                btnGerou.Text = "下老(&,)"
-                btnGerouS.Text = ChrW(&H3000) & ChrW(&H3000) & "(&.)"
-                btnChuuF.Text = ChrW(&H3000) & ChrW(&H3000) & "(&J)"
-                btnChuu.Text = "中(&K)"
-                btnSyaku.Text = ChrW(&H3000) & ChrW(&H3000) & "(&L)"
-                btnSyakuS.Text = "尺(&;)"
-                btnRokuF.Text = ChrW(&H3000) & ChrW(&H3000) & "(&U)"
-                btnRoku.Text = "六(&I)"
-                btnSiti.Text = "七(&O)"
-                btnSitiS.Text = "七(&P)"
+                btnOtu.Text = OTU_1
+                btnRou.Text = ROU_1
+                btnGerou.Text = GEROU_1
+                btnGerouS.Text = GEROUS_2
+                btnChuuF.Text = CYUUF_2
+                btnChuu.Text = CYUU_1
+                btnSyaku.Text = SYAKU_2
+                btnSyakuS.Text = SYAKUS_1
+                btnRokuF.Text = ROKUF_2
+                btnRoku.Text = ROKU_1
+                btnSiti.Text = SITI_1
+                btnSitiS.Text = SITIS_1
             ' 一揚 raises the string for lblUjiru by 3 semitones.
             Case Is = 3
                 u_jiru = 3
                 n_jiru = 0
                 m_jiru = 0
-                btnOtu.Text = ChrW(&H3000) & ChrW(&H3000) & "(&B)"
-                btnRou.Text = ChrW(&H3000) & ChrW(&H3000) & "(&M)"
-                btnGerou.Text = ChrW(&H3000) & ChrW(&H3000) & "(&,)"
-                btnGerouS.Text = ChrW(&H3000) & ChrW(&H3000) & "(&.)"
-                btnChuuF.Text = "中(&J)"
-                btnChuu.Text = ChrW(&H3000) & ChrW(&H3000) & "(&K)"
-                btnSyaku.Text = "尺(&L)"
-                btnSyakuS.Text = ChrW(&H3000) & ChrW(&H3000) & "(&;)"
-                btnRokuF.Text = "六(&U)"
-                btnRoku.Text = ChrW(&H3000) & ChrW(&H3000) & "(&I)"
-                btnSiti.Text = ChrW(&H3000) & ChrW(&H3000) & "(&O)"
-                btnSitiS.Text = ChrW(&H3000) & ChrW(&H3000) & "(&P)"
+                btnOtu.Text = OTU_2
+                btnRou.Text = ROU_2
+                btnGerou.Text = GEROU_2
+                btnGerouS.Text = GEROUS_2
+                btnChuuF.Text = CYUUF_1
+                btnChuu.Text = CYUU_2
+                btnSyaku.Text = SYAKU_1
+                btnSyakuS.Text = SYAKUS_2
+                btnRokuF.Text = ROKUF_1
+                btnRoku.Text = ROKU_2
+                btnSiti.Text = SITI_2
+                btnSitiS.Text = SITIS_2
         End Select
     End Sub
 
