@@ -12,7 +12,7 @@ Public Class Form1
 
         Try
             ' ラベル文字列表示
-            lblVer.Text = "05.004.00"
+            lblVer.Text = VER_REV
             lblCpy.Text = "Copyright(C) 2008 Sample Works T.Yamada"
 
             'INIファイルから設定情報を取得する
@@ -575,7 +575,7 @@ Public Class Form1
     ''' </summary>
     Private Sub trcbTemp_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles trcbTemp.Scroll
         'ミリ秒単位設定
-        T_Intv = 600 + (5 - trcbTemp.Value) * 80
+        T_Intv = T_Intv_Base + (5 - trcbTemp.Value) * 80
     End Sub
 
     Private Sub trcbKyJyk_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles trcbKyJyk.Scroll
@@ -1620,24 +1620,24 @@ Public Class Form1
         Select Case Gen
             Case 1
                 ' 上の心の揺れ
-                lblUjiru.Location = New Point(lblUjiru.Location.X, U_LocationY + 2)
-                System.Threading.Thread.Sleep(5)
-                lblUjiru.Location = New Point(lblUjiru.Location.X, U_LocationY - 2)
-                System.Threading.Thread.Sleep(5)
+                lblUjiru.Location = New Point(lblUjiru.Location.X, U_LocationY + GEN_SINDO_Y)
+                System.Threading.Thread.Sleep(SLEEP_TIME_G)
+                lblUjiru.Location = New Point(lblUjiru.Location.X, U_LocationY - GEN_SINDO_Y)
+                System.Threading.Thread.Sleep(SLEEP_TIME_G)
                 lblUjiru.Location = New Point(lblUjiru.Location.X, U_LocationY)
             Case 2
                 ' 中の心の揺れ
-                lblNjiru.Location = New Point(lblNjiru.Location.X, N_LocationY + 2)
-                System.Threading.Thread.Sleep(5)
-                lblNjiru.Location = New Point(lblNjiru.Location.X, N_LocationY - 2)
-                System.Threading.Thread.Sleep(5)
+                lblNjiru.Location = New Point(lblNjiru.Location.X, N_LocationY + GEN_SINDO_Y)
+                System.Threading.Thread.Sleep(SLEEP_TIME_G)
+                lblNjiru.Location = New Point(lblNjiru.Location.X, N_LocationY - GEN_SINDO_Y)
+                System.Threading.Thread.Sleep(SLEEP_TIME_G)
                 lblNjiru.Location = New Point(lblNjiru.Location.X, N_LocationY)
             Case 3
                 ' 下の心の揺れ
-                lblMjiru.Location = New Point(lblMjiru.Location.X, M_LocationY + 2)
-                System.Threading.Thread.Sleep(5)
-                lblMjiru.Location = New Point(lblMjiru.Location.X, M_LocationY - 2)
-                System.Threading.Thread.Sleep(5)
+                lblMjiru.Location = New Point(lblMjiru.Location.X, M_LocationY + GEN_SINDO_Y)
+                System.Threading.Thread.Sleep(SLEEP_TIME_G)
+                lblMjiru.Location = New Point(lblMjiru.Location.X, M_LocationY - GEN_SINDO_Y)
+                System.Threading.Thread.Sleep(SLEEP_TIME_G)
                 lblMjiru.Location = New Point(lblMjiru.Location.X, M_LocationY)
         End Select
     End Sub

@@ -80,7 +80,7 @@ Module Module1
     Public OtoKesi_Nasi As Integer = 0
     Public SpTime As Integer = 0
     Public EnsoTbl_Cnt As Integer = 0
-    Public T_Intv As Integer = 600
+    Public T_Intv As Integer = T_Intv_Base
     Public Timer_Cancel As Boolean
 
     Public Stop_Flg As Integer = 0
