@@ -863,7 +863,7 @@ Public Class Form1
                 PrintLine(3, txholder)
 
                 ' A line break in the score is a full-beat separator, so it is written as ",".
-                txholder = Replace(rtxtKnkns.Text, ChrW(&HA), ",")
+                txholder = Replace(rtxtKnkns.Text, vbLf, ",")
                 PrintLine(3, txholder)
 
                 FNMLen = Len(Slsh_FNM)
@@ -1252,52 +1252,52 @@ Public Class Form1
 
             ' The sharp and flat signs are unified before the sharp rewrites below, so that "合#"
             ' and "合＃" are both caught.
-            EnsoText = Replace(EnsoText, "＃", ChrW(&H266F)) '半角→全角
-            EnsoText = Replace(EnsoText, "#", ChrW(&H266F)) '半角→全角
-            EnsoText = Replace(EnsoText, "ｂ", ChrW(&H266D))  'ビェレみたいな半角b実は全角
-            EnsoText = Replace(EnsoText, "b", ChrW(&H266D))  'ビェレみたいな半角b実は全角
+            EnsoText = Replace(EnsoText, "＃", "♯") '半角→全角
+            EnsoText = Replace(EnsoText, "#", "♯") '半角→全角
+            EnsoText = Replace(EnsoText, "ｂ", "♭")  'ビェレみたいな半角b実は全角
+            EnsoText = Replace(EnsoText, "b", "♭")  'ビェレみたいな半角b実は全角
 
             ' Each sharp is respelled as the flat of the next name up, so the lookup table needs
             ' only flat spellings. For example, "合♯" becomes "乙♭".
-            EnsoText = Replace(EnsoText, "合" & ChrW(&H266F), "乙" & ChrW(&H266D))
-            EnsoText = Replace(EnsoText, "乙" & ChrW(&H266F), "老" & ChrW(&H266D))
-            EnsoText = Replace(EnsoText, "四" & ChrW(&H266F), "上" & ChrW(&H266D))
-            EnsoText = Replace(EnsoText, "上" & ChrW(&H266F), "中" & ChrW(&H266D))
-            EnsoText = Replace(EnsoText, "中" & ChrW(&H266F), "尺" & ChrW(&H266D))
-            EnsoText = Replace(EnsoText, "工" & ChrW(&H266F), "五" & ChrW(&H266D))
-            EnsoText = Replace(EnsoText, "五" & ChrW(&H266F), "六" & ChrW(&H266D))
+            EnsoText = Replace(EnsoText, "合♯", "乙♭")
+            EnsoText = Replace(EnsoText, "乙♯", "老♭")
+            EnsoText = Replace(EnsoText, "四♯", "上♭")
+            EnsoText = Replace(EnsoText, "上♯", "中♭")
+            EnsoText = Replace(EnsoText, "中♯", "尺♭")
+            EnsoText = Replace(EnsoText, "工♯", "五♭")
+            EnsoText = Replace(EnsoText, "五♯", "六♭")
 
             EnsoText = Replace(EnsoText, "，", ",") '全角→半角
             EnsoText = Replace(EnsoText, "：", ":") '全角→半角
             EnsoText = Replace(EnsoText, "．", ".") '全角→半角
             ' Half-width and ideographic spaces become "○", the same rest sign that btnNasi
             ' inserts.
-            EnsoText = Replace(EnsoText, " ", ChrW(&H25CB))
-            EnsoText = Replace(EnsoText, ChrW(&H3000), ChrW(&H25CB))
+            EnsoText = Replace(EnsoText, " ", "○")
+            EnsoText = Replace(EnsoText, ChrW(&H3000), "○")
             ' A line feed acts as a full-beat separator.
-            EnsoText = Replace(EnsoText, ChrW(&HA), ",")
+            EnsoText = Replace(EnsoText, vbLf, ",")
 
             ' An empty slot between two separators becomes a rest, so that every separator follows
             ' a token. For example, ",," becomes ",○,".
-            EnsoText = Replace(EnsoText, ",,", "," & ChrW(&H25CB) & ",")
-            EnsoText = Replace(EnsoText, ",:", "," & ChrW(&H25CB) & ":")
-            EnsoText = Replace(EnsoText, ",.", "," & ChrW(&H25CB) & ".")
+            EnsoText = Replace(EnsoText, ",,", ",○,")
+            EnsoText = Replace(EnsoText, ",:", ",○:")
+            EnsoText = Replace(EnsoText, ",.", ",○.")
 
-            EnsoText = Replace(EnsoText, ":,", ":" & ChrW(&H25CB) & ",")
-            EnsoText = Replace(EnsoText, "::", ":" & ChrW(&H25CB) & ":")
-            EnsoText = Replace(EnsoText, ":.", ":" & ChrW(&H25CB) & ".")
+            EnsoText = Replace(EnsoText, ":,", ":○,")
+            EnsoText = Replace(EnsoText, "::", ":○:")
+            EnsoText = Replace(EnsoText, ":.", ":○.")
 
-            EnsoText = Replace(EnsoText, ".,", "." & ChrW(&H25CB) & ",")
-            EnsoText = Replace(EnsoText, ".:", "." & ChrW(&H25CB) & ":")
-            EnsoText = Replace(EnsoText, "..", "." & ChrW(&H25CB) & ".")
+            EnsoText = Replace(EnsoText, ".,", ".○,")
+            EnsoText = Replace(EnsoText, ".:", ".○:")
+            EnsoText = Replace(EnsoText, "..", ".○.")
             ' One pass leaves every second slot of a longer run of empty slots, such as ",,,".
-            EnsoText = Replace(EnsoText, ",,", "," & ChrW(&H25CB) & ",")
-            EnsoText = Replace(EnsoText, "::", ":" & ChrW(&H25CB) & ":")
-            EnsoText = Replace(EnsoText, "..", "." & ChrW(&H25CB) & ".")
+            EnsoText = Replace(EnsoText, ",,", ",○,")
+            EnsoText = Replace(EnsoText, "::", ":○:")
+            EnsoText = Replace(EnsoText, "..", ".○.")
 
             ' A leading separator gets a rest in front for the same reason.
             If Mid(EnsoText, 1, 1) = "," Or Mid(EnsoText, 1, 1) = ":" Or Mid(EnsoText, 1, 1) = "." Then
-                EnsoText = ChrW(&H25CB) & EnsoText
+                EnsoText = "○" & EnsoText
             End If
 
             ' The normalized text is written back so that E_StartPos and E_Len index the text on
