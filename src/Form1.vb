@@ -110,9 +110,8 @@ Public Class Form1
     ''' </summary>
     Private Sub rdoChoshi_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdoHn.CheckedChanged, rdoNi.CheckedChanged, rdoSan.CheckedChanged, rdoIchi.CheckedChanged
         Dim RY As Integer
-        Dim radio As New RadioButton
+        Dim radio As RadioButton
         Dim Tmp_Text As String = ""
-        Dim Tmp_Len As Integer = 0
 
         Try
 
@@ -204,7 +203,7 @@ Public Class Form1
     ''' </summary>
     Private Sub rdoNeiro_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdoP1.CheckedChanged, rdoP2.CheckedChanged, rdoP3.CheckedChanged, rdoPiano.CheckedChanged, rdoP4.CheckedChanged, rdoP5.CheckedChanged, rdoP6.CheckedChanged, rdoKoe.CheckedChanged
         Dim PtnNo, RY As Integer
-        Dim radio As New RadioButton
+        Dim radio As RadioButton
         PtnNo = 0
         RY = 0
 
@@ -520,22 +519,19 @@ Public Class Form1
     ''' </summary>
     Private Sub KnknsiDisp(ByVal moji As String)
         Dim BF, AF As String
-        Dim textlen, moji_len, CsrPs_Top As Integer
-        Dim CsrPs_End, CsrPs_Srt As Integer
+        Dim textlen, CsrPs_Top As Integer
+        Dim CsrPs_Srt As Integer
 
         BF = ""
         AF = ""
         textlen = 0
-        moji_len = 0
         CsrPs_Top = 0
-        CsrPs_End = 0
         CsrPs_Srt = 0
 
         ' Taken before the edit so that UNDO restores the text as it was.
         Call Knkns_Save()
 
         textlen = Len(rtxtKnkns.Text)
-        moji_len = Len(moji)
 
         '現在のテキスト位置を保存
         CsrPs_Top = rtxtKnkns.SelectionStart + rtxtKnkns.SelectionLength
@@ -644,7 +640,6 @@ Public Class Form1
 
 
         Dim dr As DialogResult
-        Dim Fnm As String
 
         Dir_FNM = ""
         Slsh_FNM = ""
@@ -656,7 +651,6 @@ Public Class Form1
         KnknsCntChk_Flg = 0
         lastSlsh = 0
         kk = 0
-        Fnm = ""
 
         Try
             Dir_FNM = DirChk(KNKNS_FILEDIR)
@@ -789,7 +783,6 @@ Public Class Form1
         Dim FileOpen_Flg As Integer
         Dim txholder As String
         Dim dr As DialogResult
-        Dim Fnm As String
 
         Dir_FNM = ""
         Slsh_FNM = ""
@@ -798,7 +791,6 @@ Public Class Form1
         txholder = ""
         lastSlsh = 0
         kk = 0
-        Fnm = ""
 
         Try
             Try
@@ -900,23 +892,20 @@ Public Class Form1
         Dim TCntU, FNMLen, kk, lastSlsh As Integer
         Dim stEns As stEnso
         Dim LTmp As Integer
-        Dim STmp, MidiName, mid_FNM As String
+        Dim mid_FNM As String
         Dim FNMb_Len As Integer
         Dim FNMb_Byte() As Byte
         Dim BunK_BJi, BunK_NJi As Byte
         Dim Tmp_Name As String
-        Dim MidiSze, Tmp_Neiro, Tmp_Key, Tmp_Choshi, Tmp_KyoJyak, Tmp_OtoKesi, Tmp_Itvl As Integer
+        Dim MidiSze, Tmp_Neiro, Tmp_Key, Tmp_KyoJyak, Tmp_OtoKesi, Tmp_Itvl As Integer
         Dim TblRetCd As Integer
         Dim MidiFile As FileStream = Nothing
 
         Tmp_Neiro = 0
         Tmp_Key = 0
-        Tmp_Choshi = 0
         Tmp_OtoKesi = 0
         Tmp_Itvl = 0
         Tmp_KyoJyak = 0
-        STmp = ""
-        MidiName = ""
         Tmp_Name = ""
         mid_FNM = ""
         MidiSze = 0
@@ -939,7 +928,6 @@ Public Class Form1
             '演奏中のキー・調子を一時保存
             Tmp_Neiro = neiro
             Tmp_Key = base_key
-            Tmp_Choshi = cyosi
             Tmp_OtoKesi = OtoKesi_Nasi
             Tmp_Itvl = T_Intv
             Tmp_KyoJyak = KyoJyak
@@ -1228,20 +1216,17 @@ Public Class Form1
     Private Function EnsoTblGen() As Integer
         Dim EnsoRetCd As Integer = 0
         Dim stEns As New stEnso
-        Dim i, OnCd, PosCd, IntvCd, TgtChk As Integer
+        Dim i, OnCd, IntvCd, TgtChk As Integer
         Dim KnknsRetCd, TgtChkv, EnsoCnt As Integer
-        Dim TgtTxt As String
 
         KnknsRetCd = 0
         i = 0
         OnCd = 0
-        PosCd = 0
         IntvCd = 0
         EnsoRetCd = 0
         TgtChk = 0
         TgtChkv = 99
         EnsoCnt = 0
-        TgtTxt = ""
 
         Try
             Dim EnsoText As String = ""
@@ -1431,10 +1416,8 @@ Public Class Form1
     End Sub
 
     Private Sub EnsoPause()
-        Dim RY As Integer
-        RY = 0
 
-        RY = midi_stop()
+        midi_stop()
         Timer_Cancel = True
         tmrPlay.Stop()
 
@@ -1469,8 +1452,6 @@ Public Class Form1
     End Sub
 
     Private Sub EnsoEnd_TimerStop()
-        Dim RY As Integer
-        RY = 0
 
         Timer_Cancel = True
         tmrPlay.Stop()
@@ -1600,8 +1581,6 @@ Public Class Form1
     ''' Closes MIDI before writing the INI file and exiting.
     ''' </summary>
     Private Sub Final_prc()
-        Dim RY As Integer
-        RY = 0
 
         'MIDI関連後処理
         midi_close()
@@ -1793,9 +1772,7 @@ Public Class Form1
     Public Sub LogEdit(ByVal Msg As String)
 
         Dim LogMsg As String = ""
-        Dim BuffLen As Integer
         LogMsg = Msg & vbCrLf
-        BuffLen = Len(LogMsg)
 
         ' Focus moves to the log box, which is why callers focus rtxtKnkns again afterwards.
         rtxLog.Focus()

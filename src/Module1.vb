@@ -131,7 +131,6 @@ Module Module1
         Dim nlen As Integer = 0
         Dim w_pos As Integer = 0
         Dim wk_FCls_Flg As Integer = 0
-        Dim pstr1 As String = ""
         Try
             initDir = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) '自分のドキュメントディレクトリ
             KNKNS_FILEDIR = ""
@@ -147,7 +146,7 @@ Module Module1
                     Exit For
                 End If
             Next
-            IniFNM = Microsoft.VisualBasic.Mid(w_file, 1, w_pos) & INIFILE_NM
+            IniFNM = Mid(w_file, 1, w_pos) & INIFILE_NM
 
             FileOpen(1, IniFNM, OpenMode.Input)
             wk_FCls_Flg = 1
@@ -194,7 +193,6 @@ Module Module1
         Dim w_textline As String
         Dim wk_KdirFlg As Integer = 0
         Dim wk_MdirFlg As Integer = 0
-        Dim pstr1 As String = ""
         Dim wk_FCls_Flg As Integer = 0
         Try
 
