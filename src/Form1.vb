@@ -17,8 +17,8 @@ Public Class Form1
 
             'INIファイルから設定情報を取得する
             Call IniInfoGet()
-            nn = midiOutGetNumDevs()
-            If nn = 0 Then
+            MidiDev_Cnt = midiOutGetNumDevs()
+            If MidiDev_Cnt = 0 Then
                 MsgBox("MIDI出力ﾃﾞﾊﾞｲｽがありません")
                 System.Windows.Forms.Application.Exit()
             End If

@@ -10,7 +10,7 @@ Module Module1
     Public Declare Function midiOutClose Lib "winmm.dll" (ByVal hMidiOut As Integer) As Integer
     Public Const MMSYSERR_NOERROR As Integer = 0
 
-    Public nn As Integer
+    Public MidiDev_Cnt As Integer
     Public hMidiOut As Integer
     Public onkai As Integer
 
