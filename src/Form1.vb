@@ -1214,19 +1214,19 @@ Public Class Form1
     End Sub
 
     Private Function EnsoTblGen() As Integer
-        Dim EnsoRetCd As Integer = 0
+        Dim TgtCnt As Integer = 0
         Dim stEns As New stEnso
         Dim i, OnCd, IntvCd, TgtChk As Integer
-        Dim KnknsRetCd, TgtChkv, EnsoCnt As Integer
+        Dim KnknsRetCd, TgtChkv, EnsoLen As Integer
 
         KnknsRetCd = 0
         i = 0
         OnCd = 0
         IntvCd = 0
-        EnsoRetCd = 0
+        TgtCnt = 0
         TgtChk = 0
         TgtChkv = 99
-        EnsoCnt = 0
+        EnsoLen = 0
 
         Try
             Dim EnsoText As String = ""
@@ -1289,7 +1289,7 @@ Public Class Form1
             ' screen. Playback highlighting depends on this.
             rtxtKnkns.Text = EnsoText
 
-            EnsoCnt = Len(EnsoText)
+            EnsoLen = Len(EnsoText)
 
             If EnsoText <> EnsoText0 Then
                 LogEdit("工工四を正規表現に置き換えました。")
@@ -1299,7 +1299,7 @@ Public Class Form1
             EnsoTbl.Clear()
 
             '演奏情報-演奏テーブル作成
-            For i = 1 To EnsoCnt
+            For i = 1 To EnsoLen
                 'Startposition(演奏対象）を保存
                 TgtChk = i
 
@@ -1311,7 +1311,7 @@ Public Class Form1
                 ' with no separator counts as a full beat.
                 Do While IntvCd = 0
 
-                    If i > EnsoCnt Then
+                    If i > EnsoLen Then
                         IntvCd = 1
                         OnCd = 1
                         Exit Do
@@ -1335,12 +1335,12 @@ Public Class Form1
                     End Select
                 Loop
 
-                EnsoRetCd = EnsoRetCd + 1
+                TgtCnt = TgtCnt + 1
                 TgtChkv = KnknsTbl_Serch(TgtText)
                 ' KnknsTbl_Serch returns 99 on a miss. This test catches a miss only while
                 ' KNKNS_TBLCNT is no more than 99.
                 If TgtChkv > KNKNS_TBLCNT - 1 Then
-                    LogEdit(EnsoRetCd & "個目の「" & TgtText & "」は識別できない工工四の文字です。")
+                    LogEdit(TgtCnt & "個目の「" & TgtText & "」は識別できない工工四の文字です。")
                     MsgBox("識別できない工工四の文字が存在します。")
                     ' E_StartPos is 1-based and SelectionStart is 0-based, so the caret lands on
                     ' the first character of the unknown token.
