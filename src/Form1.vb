@@ -25,13 +25,13 @@ Public Class Form1
 
             'MIDI関連初期設定
             RtnCD = midi_open()
-            If RtnCD <> 0 Then
+            If RtnCD <> MMSYSERR_NOERROR Then
                 MsgBox("MIDI出力ﾃﾞﾊﾞｲｽのOPENに失敗しました　ﾘﾀｰﾝｺｰﾄﾞ=" & RtnCD)
                 System.Windows.Forms.Application.Exit()
             End If
 
             RtnCD = NeiroChg(neiro)
-            If RtnCD <> 0 Then
+            If RtnCD <> MMSYSERR_NOERROR Then
                 MsgBox("音色のSENDに失敗しました　ﾘﾀｰﾝｺｰﾄﾞ=" & RtnCD)
                 System.Windows.Forms.Application.Exit()
             End If
@@ -170,7 +170,7 @@ Public Class Form1
             'MIDI関連初期設定
             midi_close()
             RY = midi_open()
-            If RY <> 0 Then
+            If RY <> MMSYSERR_NOERROR Then
                 LogEdit("MIDI出力ﾃﾞﾊﾞｲｽのOPENに失敗しました　ﾘﾀｰﾝｺｰﾄﾞ=" & RY)
                 Exit Sub
             End If
@@ -185,7 +185,7 @@ Public Class Form1
 
             '音色指定
             RY = NeiroChg(neiro)
-            If RY <> 0 Then
+            If RY <> MMSYSERR_NOERROR Then
                 LogEdit("音色のSENDに失敗しました　ﾘﾀｰﾝｺｰﾄﾞ=" & RY)
                 Exit Sub
             End If
@@ -248,7 +248,7 @@ Public Class Form1
             'MIDI関連初期設定
             midi_close()
             RY = midi_open()
-            If RY <> 0 Then
+            If RY <> MMSYSERR_NOERROR Then
                 LogEdit("MIDI出力ﾃﾞﾊﾞｲｽのOPENに失敗しました　ﾘﾀｰﾝｺｰﾄﾞ=" & RY)
                 Exit Sub
             End If
@@ -284,7 +284,7 @@ Public Class Form1
 
             '音色指定
             RY = NeiroChg(neiro)
-            If RY <> 0 Then
+            If RY <> MMSYSERR_NOERROR Then
                 LogEdit("音色のSENDに失敗しました　ﾘﾀｰﾝｺｰﾄﾞ=" & RY)
             End If
 
@@ -380,7 +380,7 @@ Public Class Form1
             End If
 
             RY = midi_play(PlayCode + u_jiru)
-            If RY <> 0 Then
+            If RY <> MMSYSERR_NOERROR Then
                 LogEdit("男絃演奏に失敗しました[" & KnknsTxt & "] ﾘﾀｰﾝｺｰﾄﾞ=" & RY)
                 Exit Sub
             End If
@@ -432,7 +432,7 @@ Public Class Form1
             End If
 
             RY = midi_play(PlayCode + n_jiru)
-            If RY <> 0 Then
+            If RY <> MMSYSERR_NOERROR Then
                 LogEdit("中絃演奏に失敗しました[" & KnknsTxt & "] ﾘﾀｰﾝｺｰﾄﾞ=" & RY)
                 Exit Sub
             End If
@@ -487,7 +487,7 @@ Public Class Form1
             End If
 
             RY = midi_play(PlayCode + m_jiru)
-            If RY <> 0 Then
+            If RY <> MMSYSERR_NOERROR Then
                 LogEdit("女絃演奏に失敗しました[" & KnknsTxt & "] ﾘﾀｰﾝｺｰﾄﾞ=" & RY)
                 Exit Sub
             End If
@@ -1515,7 +1515,7 @@ Public Class Form1
             ' label.
             If stEns.E_onkai < 99 Then
                 retcd = midi_play(stEns.E_onkai)
-                If retcd <> 0 Then
+                If retcd <> MMSYSERR_NOERROR Then
                     '演奏停止関連
                     Call EnsoEnd_TimerStop()
                     LogEdit("演奏に失敗しました。")
